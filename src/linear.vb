@@ -1,0 +1,79 @@
+Option Explicit On
+
+Module linear
+    Private colorsup(,) As Integer
+    Private colorsdelta(,) As Integer
+
+    ''' <summary>
+    ''' Samples the first and last gradient lines into colour tables. gradientmupafter blends
+    ''' between them, so this must run first with the same fillcomp setup.
+    ''' </summary>
+    Public Sub gradientmup(ByRef bmcurrent As Bitmap, ByRef inpcoordinates() As Point, _
+        ByVal Startpointgrd As Point, ByVal Endpointgrd As Point)
+
+		Dim amountofgrd() As Integer = {255}, clCurrent As Color, nmccx As Integer, _
+			nmccy As Integer, c1 As Integer, amountoflinesgrd As Integer, _
+			c3 As Integer, c2 As Integer, greenold As Integer, _
+			blueold As Integer, red As Integer, green As Integer, _
+			blue As Integer, i As Integer, k As Integer, linelengthp As Integer
+
+		' Equal start and end points give no direction, so nothing is sampled and the earlier
+		' tables stay.
+		If (Startpointgrd.X = Endpointgrd.X) And (Startpointgrd.Y = Endpointgrd.Y) Then Exit Sub
+
+		Call fillcomp.setcolorsandcurvepoints(inpcoordinates)
+		amountoflinesgrd = fillcomp.gradientdirection(Startpointgrd, Endpointgrd)
+		decl.m_amountoflineslinear = fillcomp.amountoflines
+		If decl.m_amountoflineslinear < 1 Then Exit Sub
+
+		Call fillcomp.linebuilding(1)
+		linelengthp = fillcomp.linelength
+		ReDim colorsup(2, linelengthp), colorsdelta(2, linelengthp)
+
+		' Points off the bitmap are clamped to the nearest edge pixel so GetPixel stays in range.
+		For c3 = 0 To linelengthp
+			nmccx = fillcomp.resultX(c3) : nmccy = fillcomp.resultY(c3)
+			If nmccx > bmcurrent.Width - 1 Then nmccx = bmcurrent.Width - 1
+			If nmccy > bmcurrent.Height - 1 Then nmccy = bmcurrent.Height - 1
+			If nmccx < 0 Then nmccx = 0
+			If nmccy < 0 Then nmccy = 0
+			clCurrent = bmcurrent.GetPixel(nmccx, nmccy)
+			colorsup(0, c3) = clCurrent.R : colorsup(1, c3) = clCurrent.G : colorsup(2, c3) = clCurrent.B
+		Next c3
+		' This pass reuses the first line's length, so index k pairs a point of the first line
+		' with the point at the same index on the last line.
+		Call fillcomp.linebuilding(decl.m_amountoflineslinear)
+		For k = 0 To linelengthp
+			nmccx = fillcomp.resultX(k) : nmccy = fillcomp.resultY(k)
+			If nmccx > bmcurrent.Width - 1 Then nmccx = bmcurrent.Width - 1
+			If nmccy > bmcurrent.Height - 1 Then nmccy = bmcurrent.Height - 1
+			If nmccx < 0 Then nmccx = 0
+			If nmccy < 0 Then nmccy = 0
+			clCurrent = bmcurrent.GetPixel(nmccx, nmccy)
+			colorsdelta(0, k) = clCurrent.R - colorsup(0, k) : colorsdelta(1, k) = clCurrent.G - colorsup(1, k) : _
+				colorsdelta(2, k) = clCurrent.B - colorsup(2, k)
+		Next k
+
+	End Sub
+
+	Public Sub gradientmupafter(ByRef pathcoord() As Point, ByRef colorsofline _
+		() As Integer, ByVal i As Integer)
+
+		Dim grgn As Single, blue As Integer, green As Integer, red As Integer, c3 As Integer
+		Call fillcomp.linebuilding(i) : If fillcomp.linelength < 1 Then Exit Sub
+		ReDim pathcoord(fillcomp.linelength)
+		For c3 = 0 To fillcomp.linelength
+			pathcoord(c3).X = fillcomp.resultX(c3) : pathcoord(c3).Y = fillcomp.resultY(c3)
+		Next c3
+		grgn = (i - 1) / (decl.m_amountoflineslinear - 1)
+		ReDim colorsofline(fillcomp.linelength)
+		For c3 = 0 To fillcomp.linelength
+			red = colorsup(0, c3) + colorsdelta(0, c3) * grgn
+			green = colorsup(1, c3) + colorsdelta(1, c3) * grgn
+			blue = colorsup(2, c3) + colorsdelta(2, c3) * grgn
+			colorsofline(c3) = RGB(red, green, blue)
+		Next c3
+
+	End Sub
+
+End Module

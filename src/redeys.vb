@@ -1,0 +1,59 @@
+Option Explicit On
+Imports System.Math
+
+Module redeys
+	Private ptrRegion As IntPtr
+	Private Declare Function DeleteObject Lib "gdi32" (ByVal hObject As Int32) As Int32
+	Private Declare Function CreatePolygonRgn Lib "gdi32" (ByRef lpPoint As Point, ByVal nCount As Int32, ByVal nPolyFillMode As Int32) As Int32
+	Private Declare Function PtInRegion Lib "gdi32" (ByVal hRgn As IntPtr, ByVal X As Int32, ByVal Y As Int32) As Int32
+
+	''' <summary>
+	''' Lowers red inside polygon regn. Only pixels inside both the region and the bitmap change.
+	''' </summary>
+	Public Sub reds(ByRef bmcurrent As Bitmap, ByRef regn() As Point)
+
+		Dim polyregion, blue, green As Int32, pointcolo As Color, width1, height1 As Int32,
+		 g As Graphics, y2 As Double, i, j, j0 As Int32, sd2 As Double, red As Double, val1 As Int32
+
+		Dim grpath As New Drawing2D.GraphicsPath,
+		sred As Double, reg As Region, i9, rdmax, grmax, blmax, rdmin, grmin, blmin As Int32
+
+		rdmax = -100000 : grmax = -100000 : rdmin = 100000 : grmin = 100000
+		g = Graphics.FromImage(bmcurrent) : grpath.AddPolygon(regn)
+		reg = New Region(grpath) : ptrRegion = reg.GetHrgn(g)
+		For i = 0 To UBound(regn, 1)
+			If regn(i).X > rdmax Then rdmax = regn(i).X
+			If regn(i).Y > grmax Then grmax = regn(i).Y
+			If regn(i).X < rdmin Then rdmin = regn(i).X
+			If regn(i).Y < grmin Then grmin = regn(i).Y
+		Next i
+
+		' Scans the vertices' bounding box with both ends included. j returns to grmin for each
+		' column.
+		width1 = rdmax - rdmin : height1 = grmax - grmin : i9 = rdmin : j = grmin
+
+		For i = 0 To width1
+			For j0 = 0 To height1
+				polyregion = PtInRegion(ptrRegion, i9, j)
+				If polyregion <> 0 And i9 >= 0 And i9 <= bmcurrent.Width - 1 And j >= 0 And j <= bmcurrent.Height - 1 Then
+					pointcolo = bmcurrent.GetPixel(i9, j)
+					green = pointcolo.G : blue = pointcolo.B : y2 = (green + blue) / 2 : red = pointcolo.R
+
+					' Red is cut to the mean of green and blue when it exceeds 1.5 times that
+					' mean. R=200, G=60, B=80 gives mean 70 and red 70. Pixels with green and blue
+					' both 0 become grey 128 whatever their red.
+					If y2 > 0 Then
+						sred = red / y2
+						If sred > 1.5 Then
+							val1 = y2 : pointcolo = Color.FromArgb(val1, green, blue) : bmcurrent.SetPixel(i9, j, pointcolo)
+						End If
+					Else : pointcolo = Color.FromArgb(128, 128, 128) : bmcurrent.SetPixel(i9, j, pointcolo)
+					End If
+				End If
+				j = j + 1
+			Next j0
+			j = grmin : i9 = i9 + 1
+		Next i
+
+	End Sub
+End Module
