@@ -209,8 +209,8 @@ Public Class Form1
         Dim oppnt(0) As Point
         Dim oppntcolor(0) As Integer
         ' In mode 0 gradientmup is called first, with the dragged direction points.
-        If spots.curmode = 0 Then gradientmup(bmcurrent, regn, Startpointgrd, Endpointgrd)
-        amoffset = amountoflines
+        If spots.curmode = 0 Then spots.gradientmup(bmcurrent, regn, Startpointgrd, Endpointgrd)
+        amoffset = spots.amountoflines
         ' Each line is drawn separately and the picture is refreshed after each one, so the user
         ' sees the progress.
         For i = 1 To amoffset
