@@ -1,0 +1,116 @@
+Imports System.Reflection
+
+''' <summary>
+''' Each job as a user runs it: a selection drawn on the picture with the mouse, Start, a mode
+''' chosen in the dialog and OK.
+''' </summary>
+<TestFixture>
+Public Class RetouchTests
+    Private form As Form1
+
+    <SetUp>
+    Public Sub ShowForm()
+        form = New Form1
+        form.Show()
+        Using g = Graphics.FromImage(form.bmcurrent)
+            g.Clear(Color.FromArgb(200, 180, 160))
+        End Using
+    End Sub
+
+    <TearDown>
+    Public Sub CloseForm()
+        form.Dispose()
+    End Sub
+
+    Private Sub Mouse(name As String, p As Point, Optional button As MouseButtons = MouseButtons.Left)
+        GetType(Control).GetMethod("OnMouse" & name, BindingFlags.Instance Or BindingFlags.NonPublic).
+            Invoke(form.Pic11, {New MouseEventArgs(button, 1, p.X, p.Y, 0)})
+    End Sub
+
+    Private Sub Drag(ParamArray points As Point())
+        Mouse("Down", points(0))
+        For Each p In points
+            Mouse("Move", p)
+        Next
+        Mouse("Up", points(points.Length - 1))
+    End Sub
+
+    ''' <summary>A free-hand loop around centre, of the given radius.</summary>
+    Private Sub Encircle(centre As Point, radius As Integer)
+        Dim loopPoints(24) As Point
+        For i = 0 To 24
+            loopPoints(i) = New Point(centre.X + CInt(radius * Math.Cos(i * Math.PI / 12)), centre.Y + CInt(radius * Math.Sin(i * Math.PI / 12)))
+        Next
+        Drag(loopPoints)
+    End Sub
+
+    ''' <summary>Presses Start and answers the mode dialog with the given mode's button and OK.</summary>
+    Private Sub Start(mode As RadioButton)
+        Dim answer As EventHandler = Sub(s, e)
+                                         If modedialog.Visible Then modedialog.BeginInvoke(Sub()
+                                                                                                mode.Checked = True
+                                                                                                modedialog.Button3.PerformClick()
+                                                                                            End Sub)
+                                     End Sub
+        AddHandler modedialog.VisibleChanged, answer
+        form.Button1.PerformClick()
+        RemoveHandler modedialog.VisibleChanged, answer
+    End Sub
+
+    Private Function Darkest(area As Rectangle) As Integer
+        Darkest = 255
+        For x = area.Left To area.Right - 1
+            For y = area.Top To area.Bottom - 1
+                Darkest = Math.Min(Darkest, CInt(form.bmcurrent.GetPixel(x, y).G))
+            Next
+        Next
+    End Function
+
+    <Test>
+    Public Sub SpotsFillsADarkSpot()
+        Using g = Graphics.FromImage(form.bmcurrent)
+            g.FillEllipse(Brushes.Black, 92, 92, 16, 16)
+        End Using
+        Encircle(New Point(100, 100), 22)
+        Start(modedialog.RadioButton2)
+        Assert.That(Darkest(New Rectangle(90, 90, 20, 20)), [Is].GreaterThan(150))
+    End Sub
+
+    <Test>
+    Public Sub ScratchesRemovesALineAlongTheDraggedDirection()
+        Using g = Graphics.FromImage(form.bmcurrent)
+            g.FillRectangle(Brushes.Black, 199, 60, 3, 180)
+        End Using
+        form.RectangleToolStripMenuItem1.PerformClick()
+        Drag(New Point(180, 40), New Point(220, 260))
+        Start(modedialog.RadioButton1)
+        Assert.That(Darkest(New Rectangle(195, 60, 10, 180)), [Is].LessThan(50), "nothing changes before the drag")
+        Drag(New Point(170, 150), New Point(230, 150))
+        Assert.That(Darkest(New Rectangle(195, 60, 10, 180)), [Is].GreaterThan(150))
+    End Sub
+
+    <Test>
+    Public Sub RedEyesLowersRedInsideTheSelectionOnly()
+        Using g = Graphics.FromImage(form.bmcurrent)
+            g.FillEllipse(Brushes.Red, 300, 135, 30, 30)
+            g.FillEllipse(Brushes.Red, 360, 135, 30, 30)
+        End Using
+        Encircle(New Point(315, 150), 22)
+        Start(modedialog.RadioButton3)
+        Assert.That(form.bmcurrent.GetPixel(315, 150).R, [Is].LessThan(150))
+        Assert.That(form.bmcurrent.GetPixel(375, 150), [Is].EqualTo(Color.FromArgb(255, 0, 0)))
+    End Sub
+
+    <Test>
+    Public Sub APressInsideMovesTheSelectionAndOneOutsideClearsIt()
+        Dim regn = GetType(Form1).GetField("regn", BindingFlags.Instance Or BindingFlags.NonPublic)
+        Encircle(New Point(100, 100), 22)
+        Dim first As Point = regn.GetValue(form)(0)
+        Drag(New Point(100, 100), New Point(130, 110))
+        Assert.That(regn.GetValue(form)(0), [Is].EqualTo(first + New Size(30, 10)))
+        Mouse("Down", New Point(300, 250))
+        Assert.That(form.Timerselection.Enabled, [Is].False)
+        Mouse("Move", New Point(320, 260))
+        Assert.That(regn.GetValue(form)(0), [Is].EqualTo(first + New Size(30, 10)))
+    End Sub
+End Class
