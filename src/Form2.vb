@@ -75,10 +75,14 @@ Public Class Form2
 
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
         m_cancel = True
+        Me.DialogResult = DialogResult.Cancel
         Me.Hide()
     End Sub
 
     Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
+        ' Under Mono a hidden dialog is not activated again, so Activated cannot reset this.
+        m_cancel = False
+        Me.DialogResult = DialogResult.OK
         Me.Hide()
     End Sub
 

@@ -10,6 +10,7 @@ Public Class RetouchTests
 
     <SetUp>
     Public Sub ShowForm()
+        modedialog = New Form2
         form = New Form1
         form.Show()
         Using g = Graphics.FromImage(form.bmcurrent)
@@ -44,12 +45,12 @@ Public Class RetouchTests
         Drag(loopPoints)
     End Sub
 
-    ''' <summary>Presses Start and answers the mode dialog with the given mode's button and OK.</summary>
-    Private Sub Start(mode As RadioButton)
+    ''' <summary>Presses Start and answers the mode dialog with the given mode's button and OK, or Cancel.</summary>
+    Private Sub Start(mode As RadioButton, Optional cancel As Boolean = False)
         Dim answer As EventHandler = Sub(s, e)
                                          If modedialog.Visible Then modedialog.BeginInvoke(Sub()
                                                                                                 mode.Checked = True
-                                                                                                modedialog.Button3.PerformClick()
+                                                                                                If cancel Then modedialog.Button2.PerformClick() Else modedialog.Button3.PerformClick()
                                                                                             End Sub)
                                      End Sub
         AddHandler modedialog.VisibleChanged, answer
@@ -74,6 +75,22 @@ Public Class RetouchTests
         Encircle(New Point(100, 100), 22)
         Start(modedialog.RadioButton2)
         Assert.That(Darkest(New Rectangle(90, 90, 20, 20)), [Is].GreaterThan(150))
+    End Sub
+
+    <Test>
+    Public Sub StartWorksAgainAfterCancelAndAfterOk()
+        Using g = Graphics.FromImage(form.bmcurrent)
+            g.FillEllipse(Brushes.Black, 92, 92, 16, 16)
+            g.FillEllipse(Brushes.Black, 242, 92, 16, 16)
+        End Using
+        Encircle(New Point(100, 100), 22)
+        Start(modedialog.RadioButton2, cancel:=True)
+        Assert.That(Darkest(New Rectangle(90, 90, 20, 20)), [Is].LessThan(50), "Cancel changes nothing")
+        Start(modedialog.RadioButton2)
+        Encircle(New Point(250, 100), 22)
+        Start(modedialog.RadioButton2)
+        Assert.That(Darkest(New Rectangle(90, 90, 20, 20)), [Is].GreaterThan(150))
+        Assert.That(Darkest(New Rectangle(240, 90, 20, 20)), [Is].GreaterThan(150))
     End Sub
 
     <Test>
