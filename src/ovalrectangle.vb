@@ -115,7 +115,7 @@ Public Class ovalrectangle
 		If cosin = 0 Then asingl = Math.Atan(100000) + 2 * Math.Atan(1) _
 		Else :	asingl = Math.Atan(-sinus / cosin) + 2 * Math.Atan(1)
 		If krivizna = 0 Then ellipse = Height * Math.Sin(asingl) _
-		Else : ellipse = Height * (1 - Math.Sin(asingl))
+		Else ellipse = Height * (1 - Math.Sin(asingl))
 	End Function
 	Public Sub New()
 		MyBase.New()

@@ -119,6 +119,15 @@ Public Class RetouchTests
     End Sub
 
     <Test>
+    Public Sub AnEllipseSelectionIsOutlinedAsAnEllipse()
+        form.EllipseToolStripMenuItem1.PerformClick()
+        Drag(New Point(50, 50), New Point(88, 88))
+        Dim outline As Point() = GetType(Form1).GetField("regn", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(form)
+        Assert.That(outline(0), [Is].EqualTo(New Point(50, 69)), "top edge at half height at the left end")
+        Assert.That(outline.First(Function(p) p.X = 69).Y, [Is].EqualTo(50), "and at the top in the middle")
+    End Sub
+
+    <Test>
     Public Sub APressInsideMovesTheSelectionAndOneOutsideClearsIt()
         Dim regn = GetType(Form1).GetField("regn", BindingFlags.Instance Or BindingFlags.NonPublic)
         Encircle(New Point(100, 100), 22)
