@@ -31,4 +31,30 @@ Public Class StartTests
         RemoveHandler aboutform.VisibleChanged, answer
         Assert.That(shown, [Is].EqualTo(2))
     End Sub
+
+    ''' <summary>
+    ''' Help > Contents and the Help button hand the help file beside the program to the viewer
+    ''' that MONO_HELP_VIEWER names; this viewer copies what it is given.
+    ''' </summary>
+    <Test>
+    Public Sub HelpOpensTheHelpFileBesideTheProgram()
+        Dim folder = TestContext.CurrentContext.TestDirectory
+        Dim viewer = IO.Path.Combine(folder, "viewer.sh"), opened = viewer & ".chm"
+        IO.File.WriteAllText(viewer, "#!/bin/sh" & vbLf & "cp ""$1"" """ & opened & """" & vbLf)
+        Process.Start("chmod", "+x " & viewer).WaitForExit()
+        Environment.SetEnvironmentVariable("MONO_HELP_VIEWER", viewer)
+        Environment.CurrentDirectory = folder
+        Using form As New Form1
+            form.Show()
+            For Each item As ToolStripItem In {form.ContentsToolStripMenuItem, form.HelpButtonmy}
+                IO.File.Delete(opened)
+                item.PerformClick()
+                Dim waited = Stopwatch.StartNew
+                While Not IO.File.Exists(opened) AndAlso waited.ElapsedMilliseconds < 10000
+                    Threading.Thread.Sleep(50)
+                End While
+                Assert.That(IO.File.ReadAllBytes(opened).Take(4), [Is].EqualTo(Text.Encoding.ASCII.GetBytes("ITSF")), item.Name)
+            Next
+        End Using
+    End Sub
 End Class
