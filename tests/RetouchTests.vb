@@ -58,6 +58,12 @@ Public Class RetouchTests
         RemoveHandler modedialog.VisibleChanged, answer
     End Sub
 
+    Private Sub Disc(brush As Brush, centre As Point, radius As Integer)
+        Using g = Graphics.FromImage(form.bmcurrent)
+            g.FillEllipse(brush, centre.X - radius, centre.Y - radius, 2 * radius, 2 * radius)
+        End Using
+    End Sub
+
     Private Function Darkest(area As Rectangle) As Integer
         Darkest = 255
         For x = area.Left To area.Right - 1
@@ -69,9 +75,7 @@ Public Class RetouchTests
 
     <Test>
     Public Sub SpotsFillsADarkSpot()
-        Using g = Graphics.FromImage(form.bmcurrent)
-            g.FillEllipse(Brushes.Black, 92, 92, 16, 16)
-        End Using
+        Disc(Brushes.Black, New Point(100, 100), 8)
         Encircle(New Point(100, 100), 22)
         Start(modedialog.RadioButton2)
         Assert.That(Darkest(New Rectangle(90, 90, 20, 20)), [Is].GreaterThan(150))
@@ -79,10 +83,8 @@ Public Class RetouchTests
 
     <Test>
     Public Sub StartWorksAgainAfterCancelAndAfterOk()
-        Using g = Graphics.FromImage(form.bmcurrent)
-            g.FillEllipse(Brushes.Black, 92, 92, 16, 16)
-            g.FillEllipse(Brushes.Black, 242, 92, 16, 16)
-        End Using
+        Disc(Brushes.Black, New Point(100, 100), 8)
+        Disc(Brushes.Black, New Point(250, 100), 8)
         Encircle(New Point(100, 100), 22)
         Start(modedialog.RadioButton2, cancel:=True)
         Assert.That(Darkest(New Rectangle(90, 90, 20, 20)), [Is].LessThan(50), "Cancel changes nothing")
@@ -108,10 +110,8 @@ Public Class RetouchTests
 
     <Test>
     Public Sub RedEyesLowersRedInsideTheSelectionOnly()
-        Using g = Graphics.FromImage(form.bmcurrent)
-            g.FillEllipse(Brushes.Red, 300, 135, 30, 30)
-            g.FillEllipse(Brushes.Red, 360, 135, 30, 30)
-        End Using
+        Disc(Brushes.Red, New Point(315, 150), 15)
+        Disc(Brushes.Red, New Point(375, 150), 15)
         Encircle(New Point(315, 150), 22)
         Start(modedialog.RadioButton3)
         Assert.That(form.bmcurrent.GetPixel(315, 150).R, [Is].LessThan(150))
