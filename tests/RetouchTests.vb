@@ -58,6 +58,33 @@ Public Class RetouchTests
         RemoveHandler modedialog.VisibleChanged, answer
     End Sub
 
+    ''' <summary>Types path into the next file dialog and accepts it.</summary>
+    Private Sub AnswerFileDialog(path As String)
+        Dim poll As New Timer With {.Interval = 100}
+        AddHandler poll.Tick, Sub()
+                                  Dim dialog = Application.OpenForms.OfType(Of Form).FirstOrDefault(Function(f) f.GetType().Name = "DialogForm")
+                                  If dialog Is Nothing Then Exit Sub
+                                  poll.Dispose()
+                                  dialog.Controls.OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = path
+                                  dialog.Controls.OfType(Of Button).First(Function(c) c.Text = "Open" OrElse c.Text = "Save").PerformClick()
+                              End Sub
+        poll.Start()
+    End Sub
+
+    ''' <summary>Opens through File > Open a picture in the background colour, painted by paint.</summary>
+    Private Sub OpenPicture(paint As Action(Of Graphics))
+        Dim picture = IO.Path.Combine(TestContext.CurrentContext.TestDirectory, "picture.png")
+        Using opened As New Bitmap(400, 300)
+            Using g = Graphics.FromImage(opened)
+                g.Clear(Color.FromArgb(200, 180, 160))
+                paint(g)
+            End Using
+            opened.Save(picture, Imaging.ImageFormat.Png)
+        End Using
+        AnswerFileDialog(picture)
+        form.OpenToolStripMenuItem.PerformClick()
+    End Sub
+
     Private Sub Disc(brush As Brush, centre As Point, radius As Integer)
         Using g = Graphics.FromImage(form.bmcurrent)
             g.FillEllipse(brush, centre.X - radius, centre.Y - radius, 2 * radius, 2 * radius)
@@ -74,11 +101,42 @@ Public Class RetouchTests
     End Function
 
     <Test>
-    Public Sub SpotsFillsADarkSpot()
-        Disc(Brushes.Black, New Point(100, 100), 8)
+    Public Sub OpenShowsAPictureAndSaveWritesIt()
+        Dim saved = IO.Path.Combine(TestContext.CurrentContext.TestDirectory, "saved.png")
+        IO.File.Delete(saved)
+        OpenPicture(Sub(g) g.FillRectangle(Brushes.Blue, 50, 50, 20, 20))
+        Assert.That(form.Pic11.Image, [Is].SameAs(form.bmcurrent))
+        Assert.That(form.bmcurrent.GetPixel(60, 60), [Is].EqualTo(Color.FromArgb(0, 0, 255)))
+        AnswerFileDialog(saved)
+        form.SaveToolStripMenuItem.PerformClick()
+        Using back As New Bitmap(saved)
+            Assert.That(back.GetPixel(60, 60), [Is].EqualTo(Color.FromArgb(0, 0, 255)))
+        End Using
+    End Sub
+
+    <Test>
+    Public Sub SpotsFillsADarkSpotThatUndoBringsBackAndRedoFillsAgain()
+        OpenPicture(Sub(g) g.FillEllipse(Brushes.Black, 92, 92, 16, 16))
         Encircle(New Point(100, 100), 22)
         Start(modedialog.RadioButton2)
         Assert.That(Darkest(New Rectangle(90, 90, 20, 20)), [Is].GreaterThan(150))
+        form.UndoButton.PerformClick()
+        Assert.That(Darkest(New Rectangle(90, 90, 20, 20)), [Is].LessThan(50))
+        form.RedoButton.PerformClick()
+        Assert.That(Darkest(New Rectangle(90, 90, 20, 20)), [Is].GreaterThan(150))
+    End Sub
+
+    <Test>
+    Public Sub SpotsFillsTowardsTheEyedropperColour()
+        Disc(Brushes.Black, New Point(100, 100), 8)
+        Disc(Brushes.Green, New Point(300, 200), 10)
+        Mouse("Down", New Point(300, 200), MouseButtons.Right)
+        Assert.That(form.Label7.BackColor, [Is].EqualTo(Color.FromArgb(0, 128, 0)))
+        Encircle(New Point(100, 100), 22)
+        modedialog.RadioButton5.Checked = True
+        Start(modedialog.RadioButton2)
+        Dim centre = form.bmcurrent.GetPixel(100, 100)
+        Assert.That(centre.G, [Is].GreaterThan(centre.R))
     End Sub
 
     <Test>
