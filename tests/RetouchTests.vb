@@ -7,6 +7,7 @@ Imports System.Reflection
 <TestFixture>
 Public Class RetouchTests
     Private form As Form1
+    Private ReadOnly background As Color = Color.FromArgb(200, 180, 160)
 
     <SetUp>
     Public Sub ShowForm()
@@ -14,7 +15,7 @@ Public Class RetouchTests
         form = New Form1
         form.Show()
         Using g = Graphics.FromImage(form.bmcurrent)
-            g.Clear(Color.FromArgb(200, 180, 160))
+            g.Clear(background)
         End Using
     End Sub
 
@@ -76,7 +77,7 @@ Public Class RetouchTests
         Dim picture = IO.Path.Combine(TestContext.CurrentContext.TestDirectory, "picture.png")
         Using opened As New Bitmap(400, 300)
             Using g = Graphics.FromImage(opened)
-                g.Clear(Color.FromArgb(200, 180, 160))
+                g.Clear(background)
                 paint(g)
             End Using
             opened.Save(picture, Imaging.ImageFormat.Png)
