@@ -72,6 +72,22 @@ Public Class RetouchTests
         poll.Start()
     End Sub
 
+    ''' <summary>Answers the next message box with OK and gives back its text.</summary>
+    Private Function AnswerMessageBox(show As Action) As String
+        Dim text As String = Nothing
+        Dim poll As New Timer With {.Interval = 100}
+        AddHandler poll.Tick, Sub()
+                                  Dim box = Application.OpenForms.OfType(Of Form).FirstOrDefault(Function(f) f.GetType().Name = "MessageBoxForm")
+                                  If box Is Nothing Then Exit Sub
+                                  poll.Dispose()
+                                  text = box.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(box)
+                                  box.Controls.OfType(Of Button).First().PerformClick()
+                              End Sub
+        poll.Start()
+        show()
+        Return text
+    End Function
+
     ''' <summary>Opens through File > Open a picture in the background colour, painted by paint.</summary>
     Private Sub OpenPicture(paint As Action(Of Graphics))
         Dim picture = IO.Path.Combine(TestContext.CurrentContext.TestDirectory, "picture.png")
@@ -197,5 +213,27 @@ Public Class RetouchTests
         Assert.That(form.Timerselection.Enabled, [Is].False)
         Mouse("Move", New Point(320, 260))
         Assert.That(regn.GetValue(form)(0), [Is].EqualTo(first + New Size(30, 10)))
+    End Sub
+
+    <Test>
+    Public Sub HidePanelAndResizeCentreThePictureInTheWholeWidth()
+        form.Button4.PerformClick()
+        Assert.That(form.Panel3.Visible, [Is].False)
+        ' The first pass checks Hide panel alone, the second a resize.
+        For Each size In {form.Size, New Size(900, 700)}
+            form.Size = size
+            Assert.That(form.Panel1.Width, [Is].EqualTo(form.ClientSize.Width - 15))
+            Assert.That(2 * form.Pic11.Left + form.Pic11.Width, [Is].EqualTo(form.Panel1.Width).Within(1))
+            Assert.That(2 * form.Pic11.Top + form.Pic11.Height, [Is].EqualTo(form.Panel1.Height).Within(1))
+        Next
+    End Sub
+
+    <Test>
+    Public Sub PasteWithoutAnImageSaysSoAndKeepsThePicture()
+        Clipboard.Clear()
+        Dim before = form.bmcurrent
+        Dim message = AnswerMessageBox(Sub() form.PasteToolStripMenuItem1.PerformClick())
+        Assert.That(message, [Is].EqualTo("Clipboard does not contain an image"))
+        Assert.That(form.bmcurrent, [Is].SameAs(before))
     End Sub
 End Class
