@@ -59,31 +59,33 @@ Public Class RetouchTests
         RemoveHandler modedialog.VisibleChanged, answer
     End Sub
 
-    ''' <summary>Types path into the next file dialog and accepts it.</summary>
-    Private Sub AnswerFileDialog(path As String)
+    ''' <summary>Hands the next form of Mono's type typeName that opens to answer.</summary>
+    Private Sub WhenShown(typeName As String, answer As Action(Of Form))
         Dim poll As New Timer With {.Interval = 100}
         AddHandler poll.Tick, Sub()
-                                  Dim dialog = Application.OpenForms.OfType(Of Form).FirstOrDefault(Function(f) f.GetType().Name = "DialogForm")
-                                  If dialog Is Nothing Then Exit Sub
+                                  Dim shown = Application.OpenForms.OfType(Of Form).FirstOrDefault(Function(f) f.GetType().Name = typeName)
+                                  If shown Is Nothing Then Exit Sub
                                   poll.Dispose()
-                                  dialog.Controls.OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = path
-                                  dialog.Controls.OfType(Of Button).First(Function(c) c.Text = "Open" OrElse c.Text = "Save").PerformClick()
+                                  answer(shown)
                               End Sub
         poll.Start()
     End Sub
 
-    ''' <summary>Answers the next message box with OK and gives back its text.</summary>
+    ''' <summary>Types path into the next file dialog and accepts it.</summary>
+    Private Sub AnswerFileDialog(path As String)
+        WhenShown("DialogForm", Sub(dialog)
+                                    dialog.Controls.OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = path
+                                    dialog.Controls.OfType(Of Button).First(Function(c) c.Text = "Open" OrElse c.Text = "Save").PerformClick()
+                                End Sub)
+    End Sub
+
+    ''' <summary>Answers the message box that show opens with OK and gives back its text.</summary>
     Private Function AnswerMessageBox(show As Action) As String
         Dim text As String = Nothing
-        Dim poll As New Timer With {.Interval = 100}
-        AddHandler poll.Tick, Sub()
-                                  Dim box = Application.OpenForms.OfType(Of Form).FirstOrDefault(Function(f) f.GetType().Name = "MessageBoxForm")
-                                  If box Is Nothing Then Exit Sub
-                                  poll.Dispose()
-                                  text = box.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(box)
-                                  box.Controls.OfType(Of Button).First().PerformClick()
-                              End Sub
-        poll.Start()
+        WhenShown("MessageBoxForm", Sub(box)
+                                        text = box.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(box)
+                                        box.Controls.OfType(Of Button).First().PerformClick()
+                                    End Sub)
         show()
         Return text
     End Function
