@@ -510,6 +510,8 @@ Public Class Form1
         ' The form works on a clone, so later edits to bmcurrent leave the stored snapshot as it
         ' was.
         bmcurrent = picundo(undocount).Clone
+        Pic11.Width = wid
+        Pic11.Height = hed
         Pic11.Image = bmcurrent
         Pic11.Refresh()
     End Sub
@@ -705,8 +707,9 @@ Public Class Form1
         End If
         Pic11.Image = bmcurrent
         Pic11.Refresh()
-        ' The first snapshot goes into slot 0, so undo never goes back beyond the starting
-        ' picture.
+        ' The count is reset so this first snapshot replaces the constructor's blank one in slot 0,
+        ' and undo never goes back beyond the starting picture.
+        undocount = -1
         undosetting()
     End Sub
     Private Sub panelhide()

@@ -93,7 +93,7 @@ Public Class RetouchTests
     ''' <summary>Opens through File > Open a picture in the background colour, painted by paint.</summary>
     Private Sub OpenPicture(paint As Action(Of Graphics))
         Dim picture = IO.Path.Combine(TestContext.CurrentContext.TestDirectory, "picture.png")
-        Using opened As New Bitmap(400, 300)
+        Using opened As New Bitmap(500, 400)
             Using g = Graphics.FromImage(opened)
                 g.Clear(background)
                 paint(g)
@@ -143,6 +143,12 @@ Public Class RetouchTests
         Assert.That(Darkest(New Rectangle(90, 90, 20, 20)), [Is].LessThan(50))
         form.RedoButton.PerformClick()
         Assert.That(Darkest(New Rectangle(90, 90, 20, 20)), [Is].GreaterThan(150))
+        ' Past the opened picture, undo stops at the start picture and the picture box takes its size.
+        For i = 1 To 3
+            form.UndoButton.PerformClick()
+        Next
+        Assert.That(form.bmcurrent.Size, [Is].EqualTo(My.Resources._1g14.Size))
+        Assert.That(form.Pic11.Size, [Is].EqualTo(form.bmcurrent.Size))
     End Sub
 
     <Test>
