@@ -564,7 +564,12 @@ Public Class Form1
             Dim destRect As Rectangle
             Dim srcRect As Rectangle
             filenameopen = OpenFileDialog1.FileName
-            bmloaded = Drawing.Image.FromFile(filenameopen)
+            Try
+                bmloaded = Drawing.Image.FromFile(filenameopen)
+            Catch
+                MsgBox("File is not an image")
+                Exit Sub
+            End Try
             wid = bmloaded.Width
             cou = bmloaded.Height
             Pic11.Width = wid
@@ -579,6 +584,7 @@ Public Class Form1
             destRect = New Rectangle(0, 0, wid, cou)
             ' Draw the specified section of the source bitmap to the Graphics object
             gr.DrawImage(bmloaded, destRect, srcRect, units)
+            gr.Dispose()
             bmloaded.Dispose()
             Pic11.Image = bmcurrent
             ' The scroll position is reset first because Left and Top are measured from the

@@ -131,6 +131,11 @@ Public Class RetouchTests
         Using back As New Bitmap(saved)
             Assert.That(back.GetPixel(60, 60), [Is].EqualTo(Color.FromArgb(0, 0, 255)))
         End Using
+        Dim before = form.bmcurrent
+        IO.File.WriteAllText(saved, "not a picture")
+        AnswerFileDialog(saved)
+        Assert.That(AnswerMessageBox(Sub() form.OpenToolStripMenuItem.PerformClick()), [Is].EqualTo("File is not an image"))
+        Assert.That(form.bmcurrent, [Is].SameAs(before))
     End Sub
 
     <Test>
