@@ -113,11 +113,11 @@ Module manualbordinst
 	Private Sub scalebord(ByVal logicalX As Int32, ByVal logicalY As Int32)
 
 		Dim wkoef As Double, hkoef As Double, i As Int32
-		If wi = wi0 Then wkoef = 1 Else wkoef = logicalX / wi
+		If wi = wi0 Then wkoef = 1 Else wkoef = logicalX / (wi - wi0)
 		If he = he0 Then hkoef = 1 Else hkoef = logicalY / (he - he0)
 		ReDim bord(1, UBound(bor, 2))
 		For i = 0 To UBound(bor, 2)
-			bord(0, i) = wkoef * bor(0, i) : bord(1, i) = hkoef * (bor(1, i) - he0)
+			bord(0, i) = wkoef * bor(0, i) : bord(1, i) = hkoef * bor(1, i)
 		Next i
 
 	End Sub
