@@ -21,8 +21,12 @@ Module linear
 		' tables stay.
 		If (Startpointgrd.X = Endpointgrd.X) And (Startpointgrd.Y = Endpointgrd.Y) Then Exit Sub
 
+		' A selection that is rejected leaves no lines, so nothing is drawn from the last one's border.
+		decl.m_amountoflineslinear = 0
 		Call fillcomp.setcolorsandcurvepoints(inpcoordinates)
+		If UBound(inpcoordinates) < 2 Then Exit Sub
 		amountoflinesgrd = fillcomp.gradientdirection(Startpointgrd, Endpointgrd)
+		If amountoflinesgrd = 0 Then Exit Sub
 		decl.m_amountoflineslinear = fillcomp.amountoflines
 		If decl.m_amountoflineslinear < 1 Then Exit Sub
 
@@ -65,7 +69,7 @@ Module linear
 		For c3 = 0 To fillcomp.linelength
 			pathcoord(c3).X = fillcomp.resultX(c3) : pathcoord(c3).Y = fillcomp.resultY(c3)
 		Next c3
-		grgn = (i - 1) / (decl.m_amountoflineslinear - 1)
+		If decl.m_amountoflineslinear > 1 Then grgn = (i - 1) / (decl.m_amountoflineslinear - 1)
 		ReDim colorsofline(fillcomp.linelength)
 		For c3 = 0 To fillcomp.linelength
 			red = colorsup(0, c3) + colorsdelta(0, c3) * grgn
