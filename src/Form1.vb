@@ -103,10 +103,10 @@ Public Class Form1
             Startpoint.Y = right0
             Endpoint.Y = bottom0
         End If
-        wid = left0 - top0
-        hed = bottom0 - right0
-        x0 = top0
-        y0 = right0
+        wid = Endpoint.X - Startpoint.X
+        hed = Endpoint.Y - Startpoint.Y
+        x0 = Startpoint.X
+        y0 = Startpoint.Y
         curmode = mode()
         Select Case curmode
             ' For rectangle (0) and ellipse (3) modes, regn is rewritten by shapeoutput from the
@@ -644,6 +644,7 @@ Public Class Form1
         Else
             MsgBox("Clipboard does not contain an image")
         End If
+        brush1.Dispose()
     End Sub
     Private Sub SaveToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveToolStripMenuItem.Click
         savefilesub()

@@ -54,6 +54,7 @@ Module redeys
 			Next j0
 			j = grmin : i9 = i9 + 1
 		Next i
+		reg.ReleaseHrgn(ptrRegion) : reg.Dispose() : grpath.Dispose() : g.Dispose()
 
 	End Sub
 End Module
