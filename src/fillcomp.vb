@@ -9,9 +9,10 @@ Module fillcomp
     Private ofx, ofy As Integer
     ''' <summary>
     ''' Copies the selection into inputareaborder and keeps the top-left corner of its bounds for
-    ''' resultX and resultY. Fewer than three points are rejected before anything changes.
+    ''' resultX and resultY. Fewer than three points are rejected before anything changes, and
+    ''' then it returns False.
     ''' </summary>
-    Public Sub setcolorsandcurvepoints(ByRef inputcoordinates() As Point)
+    Public Function setcolorsandcurvepoints(ByRef inputcoordinates() As Point) As Boolean
         Dim i, histind As Integer
         Dim ubdinput As Integer
         Dim updownmin, updownmax, leftrightmin, leftrightmax As Integer
@@ -22,7 +23,7 @@ Module fillcomp
         ubdinput = UBound(inputcoordinates)
         If ubdinput < 2 Then  ' если без координат ....
             MsgBox(("Select image area, please"))
-            Exit Sub
+            Return False
         End If
         ReDim inputareaborder(ubdinput)
         ReDim rtn(1, ubdinput)
@@ -40,8 +41,8 @@ Module fillcomp
         Call selofselect2(rtn, updownmin, updownmax, leftrightmin, leftrightmax)
         ofx = leftrightmin
         ofy = updownmin
-
-    End Sub
+        Return True
+    End Function
 
 
     Public ReadOnly Property amountoflines() As Integer

@@ -23,8 +23,7 @@ Module linear
 
 		' A selection that is rejected leaves no lines, so nothing is drawn from the last one's border.
 		decl.m_amountoflineslinear = 0
-		Call fillcomp.setcolorsandcurvepoints(inpcoordinates)
-		If UBound(inpcoordinates) < 2 Then Exit Sub
+		If Not fillcomp.setcolorsandcurvepoints(inpcoordinates) Then Exit Sub
 		amountoflinesgrd = fillcomp.gradientdirection(Startpointgrd, Endpointgrd)
 		If amountoflinesgrd = 0 Then Exit Sub
 		decl.m_amountoflineslinear = fillcomp.amountoflines
