@@ -66,13 +66,9 @@ Public Class Form1
     Private Sub outlineregion()
         Dim i As Integer
         Dim j As Integer
-        Dim left As Integer
         Dim left0 As Integer = -100000
-        Dim top As Integer
         Dim top0 As Integer = 100000
-        Dim bottom As Integer
         Dim bottom0 As Integer = -100000
-        Dim right As Integer
         Dim right0 As Integer = 100000
         Dim x0 As Integer
         Dim y0 As Integer
@@ -307,7 +303,6 @@ Public Class Form1
     End Sub
     Private Sub Pic11_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Pic11.MouseMove
         Dim curmode As Integer
-        Dim i As Integer
         Dim j As Integer
         If e.Button = Windows.Forms.MouseButtons.Right Then
             Dim oppointcolor As Color
@@ -613,7 +608,6 @@ Public Class Form1
         Pastesub()
     End Sub
     Private Sub Pastesub()
-        Dim brush1 As SolidBrush = New SolidBrush(Color.Red)
         If My.Computer.Clipboard.ContainsImage Then
             Dim asd As Integer
             Dim asd1 As Integer
@@ -644,7 +638,6 @@ Public Class Form1
         Else
             MsgBox("Clipboard does not contain an image")
         End If
-        brush1.Dispose()
     End Sub
     Private Sub SaveToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveToolStripMenuItem.Click
         savefilesub()

@@ -18,12 +18,9 @@ Module concentric
     ''' </summary>
     Public Sub gradientmupconc()
 
-        Dim deltax, deltay As Integer
-        Dim pointscoord(0) As Point
         Dim colorcentr As Color
         Dim radius As Single
-        Dim centerx, centery As Integer
-        Dim updownmin, updownmax, leftrightmin, leftrightmax, numberofcurves As Integer
+        Dim numberofcurves As Integer
 
         Dim ubd, intj As Integer
         Dim lrmax, lrmin, udmax, udmin As Integer
@@ -85,7 +82,7 @@ Module concentric
 
         Dim ubd, intj As Integer
         Dim rcolor, gcolor, bcolor As Integer
-        Dim kred, kgreen, kblue As Single
+        Dim kred As Single
         Dim i1 As Integer
 
         i1 = m_amountoflinesconc - i

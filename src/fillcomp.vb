@@ -13,7 +13,7 @@ Module fillcomp
     ''' then it returns False.
     ''' </summary>
     Public Function setcolorsandcurvepoints(ByRef inputcoordinates() As Point) As Boolean
-        Dim i, histind As Integer
+        Dim i As Integer
         Dim ubdinput As Integer
         Dim updownmin, updownmax, leftrightmin, leftrightmax As Integer
 
@@ -200,7 +200,6 @@ Module fillcomp
 
         Dim i As Integer
         Dim j As Integer
-        Dim maxsofpoints, minsofpoints As Integer
 
         ' These are sentinels, so coordinates beyond plus or minus 200000 would not move the
         ' bounds.

@@ -11,11 +11,9 @@ Module linear
     Public Sub gradientmup(ByRef bmcurrent As Bitmap, ByRef inpcoordinates() As Point, _
         ByVal Startpointgrd As Point, ByVal Endpointgrd As Point)
 
-		Dim amountofgrd() As Integer = {255}, clCurrent As Color, nmccx As Integer, _
-			nmccy As Integer, c1 As Integer, amountoflinesgrd As Integer, _
-			c3 As Integer, c2 As Integer, greenold As Integer, _
-			blueold As Integer, red As Integer, green As Integer, _
-			blue As Integer, i As Integer, k As Integer, linelengthp As Integer
+		Dim clCurrent As Color, nmccx As Integer, _
+			nmccy As Integer, amountoflinesgrd As Integer, _
+			c3 As Integer, k As Integer, linelengthp As Integer
 
 		' Equal start and end points give no direction, so nothing is sampled and the earlier
 		' tables stay.

@@ -44,8 +44,8 @@ Module manualbordinst
 		ByVal offsetlogicalX As Int32, ByVal offsetlogicalY As Int32, Optional ByRef _
 		orientxy As Object = 1)
 
-		Dim i As Int32, newmessline As Int32, jj As Int32, linelen As Int32, _
-			yy As Int32, kk As Int32, x As Int32, y As Int32, xt As Int32, yt As Int32
+		Dim i As Int32, newmessline As Int32, jj As Int32, _
+			x As Int32, y As Int32, xt As Int32
 		Dim wkoef As Double, hkoef As Double, aaccurcy As Double
 		If wi = 0 Or he = 0 Then
 			wkoef = 1 : hkoef = 1
@@ -129,7 +129,7 @@ Module manualbordinst
 	''' </summary>
 	Private Sub linebo(ByRef bo(,) As Int32, ByVal i1 As Int32, ByVal i2 As Int32, ByVal val1 As Int32, ByVal val2 As Int32)
 
-		Dim koordlen As Int32, i5 As Int32, multikoord As Int32, somkoord As Single, o1 As Int32 _
+		Dim koordlen As Int32, multikoord As Int32, somkoord As Single, o1 As Int32 _
 			, vertex2 As Int32, i6 As Int32
 		'o1=1 - along X.
 
@@ -148,7 +148,7 @@ Module manualbordinst
 	''' </summary>
 	Private Sub linebo1(ByRef bo(,) As Int32, ByVal i1 As Int32, ByVal i2 As Int32, ByVal val1 As Int32, ByVal val2 As Int32)
 
-		Dim koordlen As Int32, i5 As Int32, multikoord As Int32, somkoord As Single, o1 As Int32 _
+		Dim koordlen As Int32, multikoord As Int32, somkoord As Single, o1 As Int32 _
 			, vertex2 As Int32, i6 As Int32
 		'o1=1 - along X.
 		o1 = IIf(i2 >= i1, 1, -1) : vertex2 = UBound(bo, 2) : ReDim Preserve bo(1, vertex2 + Math.Abs(i1 - i2))

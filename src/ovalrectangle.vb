@@ -136,7 +136,7 @@ Public Class ovalrectangle
 		' border1 holds the rectangle profile (shapes 0). border3 then adds the chosen shape to
 		' it, clamped to the full height.
 		ReDim border1(1, contup), border3(1, contup) : shapes = 0
-		Dim i, j As Int32
+		Dim j As Int32
 		Dim dxparam As Single
 		For j = 0 To contupd
 			border3(0, j) = func(j) : border3(1, j) = func1(j)
@@ -192,8 +192,8 @@ Public Class ovalrectangle
 
 		If contleftd < 1 Then contleftd = 1
 		If contupd < 1 Then contupd = 1
-		Dim zpochlen, zpochlen1 As Single, dx As Double, i As Int32, disko As Double, kT As Double, kw As Double,
-			kh As Double, x0rnd, y0rnd, zadanwidth, zadanheight, scaleh0, scalew0 As Single
+		Dim zpochlen, zpochlen1 As Single, dx As Double, i As Int32, kT As Double,
+			zadanwidth, scaleh0, scalew0 As Single
 
 		' Indices 0 to contupd hold the top edge from left to right. Indices 2*contup-1 down to
 		' contup hold the bottom edge, which therefore runs right to left. Index 2*contup repeats

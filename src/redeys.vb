@@ -13,10 +13,10 @@ Module redeys
 	Public Sub reds(ByRef bmcurrent As Bitmap, ByRef regn() As Point)
 
 		Dim polyregion, blue, green As Int32, pointcolo As Color, width1, height1 As Int32,
-		 g As Graphics, y2 As Double, i, j, j0 As Int32, sd2 As Double, red As Double, val1 As Int32
+		 g As Graphics, y2 As Double, i, j, j0 As Int32, red As Double, val1 As Int32
 
 		Dim grpath As New Drawing2D.GraphicsPath,
-		sred As Double, reg As Region, i9, rdmax, grmax, blmax, rdmin, grmin, blmin As Int32
+		sred As Double, reg As Region, i9, rdmax, grmax, rdmin, grmin As Int32
 
 		rdmax = -100000 : grmax = -100000 : rdmin = 100000 : grmin = 100000
 		g = Graphics.FromImage(bmcurrent) : grpath.AddPolygon(regn)
