@@ -66,10 +66,10 @@ Public Class Form1
     Private Sub outlineregion()
         Dim i As Integer
         Dim j As Integer
-        Dim left0 As Integer = -100000
-        Dim top0 As Integer = 100000
-        Dim bottom0 As Integer = -100000
-        Dim right0 As Integer = 100000
+        Dim xmax As Integer = -100000
+        Dim xmin As Integer = 100000
+        Dim ymax As Integer = -100000
+        Dim ymin As Integer = 100000
         Dim x0 As Integer
         Dim y0 As Integer
         Dim wid As Integer
@@ -86,18 +86,16 @@ Public Class Form1
         Else
             ' Selected region is polygon 
             For i = 0 To j
-                ' Despite the names, left0 collects the largest X, top0 the smallest X, bottom0
-                ' the largest Y and right0 the smallest Y. The start values of plus and minus
-                ' 100000 are beaten by the first real point.
-                If regn(i).X > left0 Then left0 = regn(i).X
-                If regn(i).X < top0 Then top0 = regn(i).X
-                If regn(i).Y > bottom0 Then bottom0 = regn(i).Y
-                If regn(i).Y < right0 Then right0 = regn(i).Y
+                ' The start values of plus and minus 100000 are beaten by the first real point.
+                If regn(i).X > xmax Then xmax = regn(i).X
+                If regn(i).X < xmin Then xmin = regn(i).X
+                If regn(i).Y > ymax Then ymax = regn(i).Y
+                If regn(i).Y < ymin Then ymin = regn(i).Y
             Next
-            Startpoint.X = top0
-            Endpoint.X = left0
-            Startpoint.Y = right0
-            Endpoint.Y = bottom0
+            Startpoint.X = xmin
+            Endpoint.X = xmax
+            Startpoint.Y = ymin
+            Endpoint.Y = ymax
         End If
         wid = Endpoint.X - Startpoint.X
         hed = Endpoint.Y - Startpoint.Y
@@ -543,7 +541,7 @@ Public Class Form1
     Private Sub opensub()
         Dim bmloaded As Drawing.Image
         Dim gr As Graphics
-        Dim cou As Integer
+        Dim hed As Integer
         Dim acou As Integer
         Dim acou1 As Integer
         Dim OpenFileDialog1 As New OpenFileDialog()
@@ -566,17 +564,17 @@ Public Class Form1
                 Exit Sub
             End Try
             wid = bmloaded.Width
-            cou = bmloaded.Height
+            hed = bmloaded.Height
             Pic11.Width = wid
-            Pic11.Height = cou
+            Pic11.Height = hed
             If Not bmcurrent Is Nothing Then bmcurrent.Dispose()
             ' The picture is redrawn into a new 32-bit ARGB bitmap. Graphics.FromImage cannot draw
             ' on indexed formats, and disposing the loaded image releases the file that
             ' Image.FromFile keeps locked.
-            bmcurrent = New Bitmap(wid, cou, PixelFormat.Format32bppArgb)
+            bmcurrent = New Bitmap(wid, hed, PixelFormat.Format32bppArgb)
             gr = Graphics.FromImage(bmcurrent)
-            srcRect = New Rectangle(0, 0, wid, cou)
-            destRect = New Rectangle(0, 0, wid, cou)
+            srcRect = New Rectangle(0, 0, wid, hed)
+            destRect = New Rectangle(0, 0, wid, hed)
             ' Draw the specified section of the source bitmap to the Graphics object
             gr.DrawImage(bmloaded, destRect, srcRect, units)
             gr.Dispose()
@@ -588,12 +586,12 @@ Public Class Form1
             ' A picture larger than the panel is placed at 0,0 so scrolling reaches all of it. A
             ' smaller one is centred. Example: panel width 547, picture width 300, 123.5 is
             ' rounded to 124.
-            If wid > Panel1.Width Or cou > Panel1.Height Then
+            If wid > Panel1.Width Or hed > Panel1.Height Then
                 Pic11.Left = 0
                 Pic11.Top = 0
             Else
                 acou1 = (Panel1.Width - wid) / 2
-                acou = (Panel1.Height - cou) / 2
+                acou = (Panel1.Height - hed) / 2
                 Pic11.Left = acou1
                 Pic11.Top = acou
             End If

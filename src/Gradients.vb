@@ -19,12 +19,12 @@ Module Gradients
         Dim funct As Integer
         Dim i As Integer
         Dim arr1(,) As Integer
-        Dim lenp1, lenp2, rightp, leftp As Integer
-        Dim gr, leftp1, rightp1 As Integer
+        Dim ymin, ymax, xmin, xmax As Integer
+        Dim ubd, xmin1, ymin1 As Integer
         Dim arr(,) As Integer
-        gr = UBound(handdrborder, 2)
-        ReDim arr(1, gr)
-        For i = 0 To gr
+        ubd = UBound(handdrborder, 2)
+        ReDim arr(1, ubd)
+        For i = 0 To ubd
             arr(0, i) = handdrborder(0, i)
             arr(1, i) = handdrborder(1, i)
         Next
@@ -33,28 +33,28 @@ Module Gradients
         sigma = -alphagr
         AlphaGradient = sigma + alpha
         rotate2(arr, beta)
-        ' Outputs are min y, max y, min x, max x, in that order. For x from 10 to 60, rightp is 10
+        ' Outputs are min y, max y, min x, max x, in that order. For x from 10 to 60, xmin is 10
         ' and logicalX is 50.
-        selofselect2(arr, lenp1, lenp2, rightp, leftp)
+        selofselect2(arr, ymin, ymax, xmin, xmax)
         For i = 0 To UBound(arr, 2)
-            arr(0, i) = arr(0, i) - rightp
-            arr(1, i) = arr(1, i) - lenp1
+            arr(0, i) = arr(0, i) - xmin
+            arr(1, i) = arr(1, i) - ymin
         Next
-        isets.logicalX = leftp - rightp
-        isets.logicalY = lenp2 - lenp1
+        isets.logicalX = xmax - xmin
+        isets.logicalY = ymax - ymin
         isets.funcs = funct
-        gr = UBound(arr, 2)
-        ReDim arr1(1, gr)
-        For i = 0 To gr
+        ubd = UBound(arr, 2)
+        ReDim arr1(1, ubd)
+        For i = 0 To ubd
             arr1(0, i) = arr(0, i)
             arr1(1, i) = arr(1, i)
         Next
         ' Rotating back by -alphagr restores the original orientation at the shifted position. Its
         ' negated minima give the offsets.
         rotate2(arr1, sigma)
-        selofselect2(arr1, rightp1, lenp2, leftp1, leftp)
-        isets.offsetlogicalX = 0 - leftp1
-        isets.offsetlogicalY = 0 - rightp1
+        selofselect2(arr1, ymin1, ymax, xmin1, xmax)
+        isets.offsetlogicalX = 0 - xmin1
+        isets.offsetlogicalY = 0 - ymin1
         isets.contup = isets.logicalX * contins / 100
         If funct = 2 Then
             isets.contleft = isets.logicalY * contins / 100

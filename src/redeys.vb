@@ -16,21 +16,21 @@ Module redeys
 		 g As Graphics, y2 As Double, i, j, j0 As Int32, red As Double, val1 As Int32
 
 		Dim grpath As New Drawing2D.GraphicsPath,
-		sred As Double, reg As Region, i9, rdmax, grmax, rdmin, grmin As Int32
+		sred As Double, reg As Region, i9, xmax, ymax, xmin, ymin As Int32
 
-		rdmax = -100000 : grmax = -100000 : rdmin = 100000 : grmin = 100000
+		xmax = -100000 : ymax = -100000 : xmin = 100000 : ymin = 100000
 		g = Graphics.FromImage(bmcurrent) : grpath.AddPolygon(regn)
 		reg = New Region(grpath) : ptrRegion = reg.GetHrgn(g)
 		For i = 0 To UBound(regn, 1)
-			If regn(i).X > rdmax Then rdmax = regn(i).X
-			If regn(i).Y > grmax Then grmax = regn(i).Y
-			If regn(i).X < rdmin Then rdmin = regn(i).X
-			If regn(i).Y < grmin Then grmin = regn(i).Y
+			If regn(i).X > xmax Then xmax = regn(i).X
+			If regn(i).Y > ymax Then ymax = regn(i).Y
+			If regn(i).X < xmin Then xmin = regn(i).X
+			If regn(i).Y < ymin Then ymin = regn(i).Y
 		Next i
 
-		' Scans the vertices' bounding box with both ends included. j returns to grmin for each
+		' Scans the vertices' bounding box with both ends included. j returns to ymin for each
 		' column.
-		width1 = rdmax - rdmin : height1 = grmax - grmin : i9 = rdmin : j = grmin
+		width1 = xmax - xmin : height1 = ymax - ymin : i9 = xmin : j = ymin
 
 		For i = 0 To width1
 			For j0 = 0 To height1
@@ -52,7 +52,7 @@ Module redeys
 				End If
 				j = j + 1
 			Next j0
-			j = grmin : i9 = i9 + 1
+			j = ymin : i9 = i9 + 1
 		Next i
 		reg.ReleaseHrgn(ptrRegion) : reg.Dispose() : grpath.Dispose() : g.Dispose()
 
