@@ -39,7 +39,7 @@ Partial Class Form1
         Me.ToolStrip1 = New System.Windows.Forms.ToolStrip()
         Me.OpenButton = New System.Windows.Forms.ToolStripButton()
         Me.ToolStripSeparator8 = New System.Windows.Forms.ToolStripSeparator()
-        Me.ClearButton = New System.Windows.Forms.ToolStripButton()
+        Me.SaveButton = New System.Windows.Forms.ToolStripButton()
         Me.ToolStripSeparator11 = New System.Windows.Forms.ToolStripSeparator()
         Me.ToolStripButton1 = New System.Windows.Forms.ToolStripButton()
         Me.ToolStripSeparator12 = New System.Windows.Forms.ToolStripSeparator()
@@ -170,7 +170,7 @@ Partial Class Form1
         '
         'ToolStrip1
         '
-        Me.ToolStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.OpenButton, Me.ToolStripSeparator8, Me.ClearButton, Me.ToolStripSeparator11, Me.ToolStripButton1, Me.ToolStripSeparator12, Me.ToolStripButton3, Me.ToolStripSeparator13, Me.ToolStripButton2, Me.ToolStripSeparator10, Me.ToolStripSeparator7, Me.ToolStripButton4, Me.ToolStripSeparator9, Me.DropDownButton, Me.ToolStripSeparator1, Me.ToolStripSeparator2, Me.StartButton, Me.ToolStripSeparator6, Me.ToolStripSeparator3, Me.UndoButtonStrip, Me.RedoButtonStrip, Me.ToolStripSeparator4, Me.ToolStripSeparator5, Me.HelpButtonmy})
+        Me.ToolStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.OpenButton, Me.ToolStripSeparator8, Me.SaveButton, Me.ToolStripSeparator11, Me.ToolStripButton1, Me.ToolStripSeparator12, Me.ToolStripButton3, Me.ToolStripSeparator13, Me.ToolStripButton2, Me.ToolStripSeparator10, Me.ToolStripSeparator7, Me.ToolStripButton4, Me.ToolStripSeparator9, Me.DropDownButton, Me.ToolStripSeparator1, Me.ToolStripSeparator2, Me.StartButton, Me.ToolStripSeparator6, Me.ToolStripSeparator3, Me.UndoButtonStrip, Me.RedoButtonStrip, Me.ToolStripSeparator4, Me.ToolStripSeparator5, Me.HelpButtonmy})
         Me.ToolStrip1.Location = New System.Drawing.Point(0, 24)
         Me.ToolStrip1.Name = "ToolStrip1"
         Me.ToolStrip1.Size = New System.Drawing.Size(780, 25)
@@ -192,15 +192,15 @@ Partial Class Form1
         Me.ToolStripSeparator8.Name = "ToolStripSeparator8"
         Me.ToolStripSeparator8.Size = New System.Drawing.Size(6, 25)
         '
-        'ClearButton
+        'SaveButton
         '
-        Me.ClearButton.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
-        Me.ClearButton.Image = CType(resources.GetObject("ClearButton.Image"), System.Drawing.Image)
-        Me.ClearButton.ImageTransparentColor = System.Drawing.Color.Magenta
-        Me.ClearButton.Name = "ClearButton"
-        Me.ClearButton.Size = New System.Drawing.Size(23, 22)
-        Me.ClearButton.Text = "ToolStripButton1"
-        Me.ClearButton.ToolTipText = "Save"
+        Me.SaveButton.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.SaveButton.Image = CType(resources.GetObject("SaveButton.Image"), System.Drawing.Image)
+        Me.SaveButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.SaveButton.Name = "SaveButton"
+        Me.SaveButton.Size = New System.Drawing.Size(23, 22)
+        Me.SaveButton.Text = "ToolStripButton1"
+        Me.SaveButton.ToolTipText = "Save"
         '
         'ToolStripSeparator11
         '
@@ -582,7 +582,7 @@ Partial Class Form1
     Friend WithEvents ToolStrip1 As System.Windows.Forms.ToolStrip
     Friend WithEvents OpenButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolStripSeparator8 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents ClearButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents SaveButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolStripSeparator11 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents ToolStripButton1 As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolStripSeparator12 As System.Windows.Forms.ToolStripSeparator

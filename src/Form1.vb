@@ -755,10 +755,7 @@ Public Class Form1
     Private Sub OpenButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OpenButton.Click
         opensub()
     End Sub
-    ''' <summary>
-    ''' Despite its name, this button saves; its tooltip reads Save.
-    ''' </summary>
-    Private Sub ClearButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ClearButton.Click
+    Private Sub SaveButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveButton.Click
         savefilesub()
     End Sub
     Private Sub StartButton_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles StartButton.Click
