@@ -524,9 +524,7 @@ Public Class Form1
     ''' 0 is rectangle, 1 is freehand and 3 is ellipse.
     ''' </summary>
     Public Function mode() As Integer
-        Dim modeofselectionout As Integer
-        modeofselectionout = modeofselection
-        Return modeofselectionout
+        Return modeofselection
     End Function
     Private Sub ContentsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ContentsToolStripMenuItem.Click
         Try
@@ -542,8 +540,6 @@ Public Class Form1
         Dim bmloaded As Drawing.Image
         Dim gr As Graphics
         Dim hed As Integer
-        Dim acou As Integer
-        Dim acou1 As Integer
         Dim OpenFileDialog1 As New OpenFileDialog()
         OpenFileDialog1.InitialDirectory = "D:\R"
         OpenFileDialog1.CheckFileExists = True
@@ -590,10 +586,8 @@ Public Class Form1
                 Pic11.Left = 0
                 Pic11.Top = 0
             Else
-                acou1 = (Panel1.Width - wid) / 2
-                acou = (Panel1.Height - hed) / 2
-                Pic11.Left = acou1
-                Pic11.Top = acou
+                Pic11.Left = (Panel1.Width - wid) / 2
+                Pic11.Top = (Panel1.Height - hed) / 2
             End If
             undosetting()
             Pic11.Refresh()
@@ -607,8 +601,6 @@ Public Class Form1
     End Sub
     Private Sub Pastesub()
         If My.Computer.Clipboard.ContainsImage Then
-            Dim asd As Integer
-            Dim asd1 As Integer
             Dim hed As Integer
             Dim wid As Integer
             Dim retrievedData As System.Windows.Forms.IDataObject
@@ -625,10 +617,8 @@ Public Class Form1
                 Pic11.Left = 0
                 Pic11.Top = 0
             Else
-                asd1 = (Panel1.Width - wid) / 2
-                asd = (Panel1.Height - hed) / 2
-                Pic11.Left = asd1
-                Pic11.Top = asd
+                Pic11.Left = (Panel1.Width - wid) / 2
+                Pic11.Top = (Panel1.Height - hed) / 2
             End If
             Pic11.Image = bmcurrent
             Pic11.Refresh()
@@ -692,16 +682,12 @@ Public Class Form1
         Pic11.Width = bmcurrent.Width
         Pic11.Height = bmcurrent.Height
         Panel1.AutoScrollPosition = New System.Drawing.Point(0, 0)
-        Dim axis0 As Integer
-        Dim axis1 As Integer
         If bmcurrent.Width > Panel1.Width Or bmcurrent.Height > Panel1.Height Then
             Pic11.Left = 0
             Pic11.Top = 0
         Else
-            axis1 = (Panel1.Width - bmcurrent.Width) / 2
-            axis0 = (Panel1.Height - bmcurrent.Height) / 2
-            Pic11.Left = axis1
-            Pic11.Top = axis0
+            Pic11.Left = (Panel1.Width - bmcurrent.Width) / 2
+            Pic11.Top = (Panel1.Height - bmcurrent.Height) / 2
         End If
         Pic11.Image = bmcurrent
         Pic11.Refresh()
@@ -711,17 +697,13 @@ Public Class Form1
         undosetting()
     End Sub
     Private Sub panelhide()
-        Dim axis0 As Integer
-        Dim axis1 As Integer
         Panel1.AutoScrollPosition = New System.Drawing.Point(0, 0)
         If bmcurrent.Width > Panel1.Width Or bmcurrent.Height > Panel1.Height Then
             Pic11.Left = 0
             Pic11.Top = 0
         Else
-            axis1 = (Panel1.Width - bmcurrent.Width) / 2
-            axis0 = (Panel1.Height - bmcurrent.Height) / 2
-            Pic11.Left = axis1
-            Pic11.Top = axis0
+            Pic11.Left = (Panel1.Width - bmcurrent.Width) / 2
+            Pic11.Top = (Panel1.Height - bmcurrent.Height) / 2
         End If
     End Sub
     Private Sub Form1_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize

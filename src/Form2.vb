@@ -61,9 +61,7 @@ Public Class Form2
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         ColorDialog1.ShowDialog()
-        Dim pickedcolor As Color
-        pickedcolor = ColorDialog1.Color
-        Label4.BackColor = pickedcolor
+        Label4.BackColor = ColorDialog1.Color
     End Sub
 
     ''' <summary>

@@ -214,10 +214,10 @@ Module fillcomp
             ' their first 90001 points only.
             If i > 90000 Then Exit For
 
-            leftrightmin = CInt(IIf(leftrightmin < linecor(0, i), leftrightmin, linecor(0, i)))
-            leftrightmax = CInt(IIf(leftrightmax > linecor(0, i), leftrightmax, linecor(0, i)))
-            updownmin = CInt(IIf(updownmin < linecor(1, i), updownmin, linecor(1, i)))
-            updownmax = CInt(IIf(updownmax > linecor(1, i), updownmax, linecor(1, i)))
+            leftrightmin = IIf(leftrightmin < linecor(0, i), leftrightmin, linecor(0, i))
+            leftrightmax = IIf(leftrightmax > linecor(0, i), leftrightmax, linecor(0, i))
+            updownmin = IIf(updownmin < linecor(1, i), updownmin, linecor(1, i))
+            updownmax = IIf(updownmax > linecor(1, i), updownmax, linecor(1, i))
         Next
     End Sub
 
