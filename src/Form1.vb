@@ -168,13 +168,13 @@ Public Class Form1
         result = setmode(bmcurrent, regn)
         ' When setmode returns False nothing is applied and no snapshot is taken.
         If result = False Then Exit Sub
-        If spots.curmode = 1 Then
+        If spots.curmode = spotsmodes.spots Then
             Endrawline()
             undosetting()
-        ElseIf spots.curmode = 0 Then
+        ElseIf spots.curmode = spotsmodes.scratches Then
             timeronout = timerselectiongragient
             SettingState = statesvalues.gradient
-        ElseIf spots.curmode = 2 Then
+        ElseIf spots.curmode = spotsmodes.redeyes Then
             undosetting()
         End If
     End Sub
@@ -202,8 +202,8 @@ Public Class Form1
         Dim i As Integer
         Dim oppnt(0) As Point
         Dim oppntcolor(0) As Integer
-        ' In mode 0 gradientmup is called first, with the dragged direction points.
-        If spots.curmode = 0 Then spots.gradientmup(bmcurrent, regn, Startpointgrd, Endpointgrd)
+        ' In scratches mode gradientmup is called first, with the dragged direction points.
+        If spots.curmode = spotsmodes.scratches Then spots.gradientmup(bmcurrent, regn, Startpointgrd, Endpointgrd)
         amoffset = spots.amountoflines
         ' Each line is drawn separately and the picture is refreshed after each one, so the user
         ' sees the progress.
@@ -212,9 +212,9 @@ Public Class Form1
             Call drline(bmcurrent, oppnt, oppntcolor, i - 1, rastersuboperation)
             Pic11.Refresh()
         Next
-        ' After mode 1 the user draws a new selection. Otherwise the form stays in gradient state,
+        ' After spots the user draws a new selection. Otherwise the form stays in gradient state,
         ' so another drag sets a new direction.
-        If spots.curmode = 1 Then
+        If spots.curmode = spotsmodes.spots Then
             timeronout = timerselectionblinkig
             SettingState = statesvalues.begindraw
         Else
@@ -282,11 +282,11 @@ Public Class Form1
                     deleteframe()
                     Exit Select
                 End If
-                ' Fill mode 2 is the GDI winding rule, so a freehand outline that crosses itself
+                ' WINDING is the GDI winding fill mode, so a freehand outline that crosses itself
                 ' still counts its loops as inside. PtInRegion returns nonzero when the click lies
                 ' inside the selection; the region handle is freed on every click, whatever the
                 ' result.
-                hRgn = CreatePolygonRgn(regn(0), UBound(regn) + 1, 2)
+                hRgn = CreatePolygonRgn(regn(0), UBound(regn) + 1, WINDING)
                 result = PtInRegion(hRgn, e.X, e.Y)  ' = 0 Point is not in a selection
                 '                                    '# 0 Point is in a selection
                 result1 = DeleteObject(hRgn)

@@ -12,17 +12,17 @@ Public Class Form2
     End Property
 
     ''' <summary>
-    ''' Mode code: 0 is scratches, 1 is spots, 2 is red eyes.
+    ''' A spotsmodes value: scratches, spots or red eyes.
     ''' </summary>
     Public ReadOnly Property currentmode As Integer
         Get
             Dim crmode As Integer
             If RadioButton1.Checked Then
-                crmode = 0
+                crmode = spotsmodes.scratches
             ElseIf RadioButton2.Checked Then
-                crmode = 1
+                crmode = spotsmodes.spots
             Else
-                crmode = 2
+                crmode = spotsmodes.redeyes
             End If
             Return crmode
         End Get

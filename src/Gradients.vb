@@ -79,7 +79,7 @@ Module Gradients
         leftrightmin = 200000
         leftrightmax = -200000
         For i = 0 To UBound(linecor, 2)
-            If i > 90000 Then Exit For
+            If i > maximumpointsselectiion Then Exit For
             leftrightmin = IIf(leftrightmin < linecor(0, i), leftrightmin, linecor(0, i))
             leftrightmax = IIf(leftrightmax > linecor(0, i), leftrightmax, linecor(0, i))
             updownmin = IIf(updownmin < linecor(1, i), updownmin, linecor(1, i))
@@ -147,9 +147,9 @@ Module Gradients
         Dim pr As Double
         If x = 0 Then
             If y > 0 Then
-                pr = CSng(Math.PI / 2)
+                pr = piontwo
             Else
-                pr = CSng(Math.PI / 2) + Math.PI
+                pr = piontwo + Math.PI
             End If
         ElseIf y = 0 Then
             If x > 0 Then
@@ -164,7 +164,7 @@ Module Gradients
             If x > 0 And y > 0 Then
                 pr = pr
             ElseIf x > 0 And y < 0 Then
-                pr = CSng(Math.PI * 2) - pr
+                pr = twopi - pr
             ElseIf x < 0 And y > 0 Then
                 pr = Math.PI - pr
             Else

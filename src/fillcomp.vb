@@ -212,7 +212,7 @@ Module fillcomp
 
             ' Stops at index 90000, the last column of rtn1, so larger outlines are measured by
             ' their first 90001 points only.
-            If i > 90000 Then Exit For
+            If i > maximumpointsselectiion Then Exit For
 
             leftrightmin = IIf(leftrightmin < linecor(0, i), leftrightmin, linecor(0, i))
             leftrightmax = IIf(leftrightmax > linecor(0, i), leftrightmax, linecor(0, i))

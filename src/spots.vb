@@ -1,26 +1,26 @@
 Module spots
     ''' <summary>
-    ''' Returns False only when the dialog is cancelled; mode 0 does no extra work here.
+    ''' Returns False only when the dialog is cancelled; scratches mode does no extra work here.
     ''' </summary>
     Public Function setmode(ByRef bmcurrent As Bitmap, ByRef regn As Point()) As Boolean
         ' This must run before ShowDialog, because it sets the dialog's centre colour.
         getcolorcentr(bmcurrent, regn)
         modedialog.ShowDialog()
         If modedialog.Cancel Then Return False
-        If modedialog.currentmode = 1 Then
+        If modedialog.currentmode = spotsmodes.spots Then
             Call concentric.gradientmupconc()
-        ElseIf modedialog.currentmode = 2 Then
+        ElseIf modedialog.currentmode = spotsmodes.redeyes Then
             redeys.reds(bmcurrent, regn)
-        ElseIf modedialog.currentmode = 0 Then
+        ElseIf modedialog.currentmode = spotsmodes.scratches Then
 
 
         End If
         Return True
     End Function
     Public Sub grad(ByRef pathcoord As Point(), ByRef colorsofline As Integer(), i As Integer)
-        If modedialog.currentmode = 1 Then
+        If modedialog.currentmode = spotsmodes.spots Then
             Call concentric.gradientmupafterconc(pathcoord, colorsofline, i)
-        ElseIf modedialog.currentmode = 0 Then
+        ElseIf modedialog.currentmode = spotsmodes.scratches Then
             ' Linear indexes sit two ahead, matching the two subtracted in amountoflines.
             i += 2
             Call linear.gradientmupafter(pathcoord, colorsofline, i)
@@ -39,9 +39,9 @@ Module spots
     End Property
     Public ReadOnly Property amountoflines As Integer
         Get
-            If curmode = 1 Then
+            If curmode = spotsmodes.spots Then
                 Return m_amountoflinesconc
-            ElseIf curmode = 0 Then
+            ElseIf curmode = spotsmodes.scratches Then
                 Return m_amountoflineslinear - 2
             End If
             ' Any other mode, such as red-eye, reports no lines.
