@@ -4,8 +4,8 @@ Public Class Form1
     Dim modeofselection As Integer = 1    ' freehand
     Dim timeronout As Integer = 0
     Const timerselectiondragging = 1
-    Const timerselectionblinkig = 2
-    Const timerselectionGragient = 7
+    Const timerselectionblinking = 2
+    Const timerselectiongradient = 7
     Dim blockpos As Integer = 2
     ' Undo
     Dim undocount As Integer = -1
@@ -134,16 +134,16 @@ Public Class Form1
         Pic11.Refresh()
     End Sub
     Public Sub showblinkedselection()
-        If timeronout <> timerselectionblinkig Then
+        If timeronout <> timerselectionblinking Then
             HideSelection()
             Timerselection.Enabled = True
-            timeronout = timerselectionblinkig
+            timeronout = timerselectionblinking
         End If
     End Sub
     Public Sub showdragedselection()
         ' In gradient state the direction line must stay drawn, so the dragging style is not
         ' applied.
-        If timeronout = timerselectiongragient Then Exit Sub
+        If timeronout = timerselectiongradient Then Exit Sub
         ' The dragging style does not restart the timer; the outline is repainted only from mouse
         ' moves.
         If timeronout <> timerselectiondragging Then
@@ -172,7 +172,7 @@ Public Class Form1
             Endrawline()
             undosetting()
         ElseIf spots.curmode = spotsmodes.scratches Then
-            timeronout = timerselectiongragient
+            timeronout = timerselectiongradient
             SettingState = statesvalues.gradient
         ElseIf spots.curmode = spotsmodes.redeyes Then
             undosetting()
@@ -197,7 +197,7 @@ Public Class Form1
         Label4.BackColor = colorr
     End Sub
     Private Sub Endrawline()
-        Dim rastersuboperation As Integer = 2
+        Dim drwidth As Integer = 2
         Dim amoffset As Integer
         Dim i As Integer
         Dim oppnt(0) As Point
@@ -209,16 +209,16 @@ Public Class Form1
         ' sees the progress.
         For i = 1 To amoffset
             Call grad(oppnt, oppntcolor, i - 1)
-            Call drline(bmcurrent, oppnt, oppntcolor, i - 1, rastersuboperation)
+            Call drline(bmcurrent, oppnt, oppntcolor, i - 1, drwidth)
             Pic11.Refresh()
         Next
         ' After spots the user draws a new selection. Otherwise the form stays in gradient state,
         ' so another drag sets a new direction.
         If spots.curmode = spotsmodes.spots Then
-            timeronout = timerselectionblinkig
+            timeronout = timerselectionblinking
             SettingState = statesvalues.begindraw
         Else
-            timeronout = timerselectiongragient
+            timeronout = timerselectiongradient
             SettingState = statesvalues.gradient
         End If
     End Sub
@@ -412,7 +412,7 @@ Public Class Form1
             End If
 
         End If
-        If ((timeronout = timerselectionblinkig) Or (timeronout = timerselectiongragient)) And (UBound(regn) > 0) Then
+        If ((timeronout = timerselectionblinking) Or (timeronout = timerselectiongradient)) And (UBound(regn) > 0) Then
             ' blockpos steps 4, 6, 8, 10, 2 and so on, shifting the dash offset on each repaint so
             ' the dashes of the blinking outline appear to move.
             blockpos = blockpos + 2
@@ -437,7 +437,7 @@ Public Class Form1
                 Catch
                 End Try
             End If
-            If timeronout = timerselectiongragient Then
+            If timeronout = timerselectiongradient Then
                 g.DrawLine(newfreeform, Startpointgrd, Endpointgrd)
                 Try
                     g.DrawLine(newfreeform1, Startpointgrd, Endpointgrd)

@@ -82,11 +82,11 @@ Module concentric
 
         Dim ubd, intj As Integer
         Dim rcolor, gcolor, bcolor As Integer
-        Dim kred As Single
+        Dim kscale As Single
         Dim i1 As Integer
 
         i1 = m_amountoflinesconc - i
-        kred = CSng(i1 / m_amountoflinesconc)
+        kscale = CSng(i1 / m_amountoflinesconc)
 
         ubd = UBound(xbord)
 
@@ -96,8 +96,8 @@ Module concentric
         For intj = 0 To ubd
 
 
-            pathcoord(intj).X = CInt(xcentr + xdelta(intj) * (kred))
-            pathcoord(intj).Y = CInt(ycentr + ydelta(intj) * (kred))
+            pathcoord(intj).X = CInt(xcentr + xdelta(intj) * (kscale))
+            pathcoord(intj).Y = CInt(ycentr + ydelta(intj) * (kscale))
 
             rcolor = CInt(colorcentrr - colordeltar(intj) * (i1))
             gcolor = CInt(colorcentrg - colordeltag(intj) * (i1))

@@ -13,7 +13,7 @@ Module redeys
 	Public Sub reds(ByRef bmcurrent As Bitmap, ByRef regn() As Point)
 
 		Dim polyregion, blue, green As Int32, pointcolo As Color, width1, height1 As Int32,
-		 g As Graphics, y2 As Double, i, j, j0 As Int32, red As Double, val1 As Int32
+		 g As Graphics, gbmean As Double, i, j, j0 As Int32, red As Double, val1 As Int32
 
 		Dim grpath As New Drawing2D.GraphicsPath,
 		sred As Double, reg As Region, i9, xmax, ymax, xmin, ymin As Int32
@@ -37,15 +37,15 @@ Module redeys
 				polyregion = PtInRegion(ptrRegion, i9, j)
 				If polyregion <> 0 And i9 >= 0 And i9 <= bmcurrent.Width - 1 And j >= 0 And j <= bmcurrent.Height - 1 Then
 					pointcolo = bmcurrent.GetPixel(i9, j)
-					green = pointcolo.G : blue = pointcolo.B : y2 = (green + blue) / 2 : red = pointcolo.R
+					green = pointcolo.G : blue = pointcolo.B : gbmean = (green + blue) / 2 : red = pointcolo.R
 
 					' Red is cut to the mean of green and blue when it exceeds 1.5 times that
 					' mean. R=200, G=60, B=80 gives mean 70 and red 70. Pixels with green and blue
 					' both 0 become grey 128 whatever their red.
-					If y2 > 0 Then
-						sred = red / y2
+					If gbmean > 0 Then
+						sred = red / gbmean
 						If sred > 1.5 Then
-							val1 = y2 : pointcolo = Color.FromArgb(val1, green, blue) : bmcurrent.SetPixel(i9, j, pointcolo)
+							val1 = gbmean : pointcolo = Color.FromArgb(val1, green, blue) : bmcurrent.SetPixel(i9, j, pointcolo)
 						End If
 					Else : pointcolo = Color.FromArgb(128, 128, 128) : bmcurrent.SetPixel(i9, j, pointcolo)
 					End If

@@ -138,8 +138,8 @@ Module spots
     ''' (3,2) and (4,2), since CInt rounds halves to even.
     ''' </summary>
     Private Sub twopoints(ByRef shortlines As Point(), X1 As Integer, Y1 As Integer, X2 As Integer, Y2 As Integer)
-        Dim k As Single, z As Single, betwlines As Integer, mscana As Integer, elemnum As Integer
-        mscana = UBound(shortlines)
+        Dim k As Single, z As Single, betwlines As Integer, lastpoint As Integer, elemnum As Integer
+        lastpoint = UBound(shortlines)
 
         ' This branch always has at least two steps, so the division never hits zero.
         If (Math.Abs(X1 - X2) > 1 Or Math.Abs(Y1 - Y2) > 1) Then
@@ -150,20 +150,20 @@ Module spots
             End If
             k = (X2 - X1) / betwlines
             z = (Y2 - Y1) / betwlines
-            ReDim Preserve shortlines(mscana + betwlines)
+            ReDim Preserve shortlines(lastpoint + betwlines)
             For a = 1 To betwlines - 1
-                elemnum = mscana + a
+                elemnum = lastpoint + a
                 shortlines(elemnum).X = CInt(X1 + a * k)
                 shortlines(elemnum).Y = CInt(Y1 + a * z)
             Next
-            mscana += betwlines
-            shortlines(mscana).X = X2
-            shortlines(mscana).Y = Y2
+            lastpoint += betwlines
+            shortlines(lastpoint).X = X2
+            shortlines(lastpoint).Y = Y2
         Else
-            mscana += 1
-            ReDim Preserve shortlines(mscana)
-            shortlines(mscana).X = X2
-            shortlines(mscana).Y = Y2
+            lastpoint += 1
+            ReDim Preserve shortlines(lastpoint)
+            shortlines(lastpoint).X = X2
+            shortlines(lastpoint).Y = Y2
         End If
     End Sub
 
