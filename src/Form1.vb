@@ -160,10 +160,7 @@ Public Class Form1
         ButStart()
     End Sub
     Private Sub ButStart()
-        Dim startpos As Integer = 0
-        Dim endpos As Integer
         Dim result As Boolean
-        endpos = 1
         showblinkedselection()
         result = setmode(bmcurrent, regn)
         ' When setmode returns False nothing is applied and no snapshot is taken.
